@@ -112,7 +112,7 @@ Public Class Frm_Import
             My.Computer.FileSystem.CopyFile(ExportPath & "\Tribes.db", My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\Tribes.db")
         Catch ex As Exception
             MsgBox(ex.Message)
-            If My.Computer.FileSystem.DirectoryExists(ExportPath) Then Directory.Delete(ExportPath)
+            If My.Computer.FileSystem.DirectoryExists(ExportPath) Then Directory.Delete(ExportPath, True)
             DeleteTribeFile()
         End Try
     End Sub

@@ -19,6 +19,8 @@ Public Class Frm_ImportTests
 
     Public Sub New()
         Directory.CreateDirectory(work)
+        Sql(register, "DELETE FROM Tribes")
+        If Directory.Exists(tribes) Then Directory.Delete(tribes, True)
         Dim handle As IntPtr = form.Handle
     End Sub
 
