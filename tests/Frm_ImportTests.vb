@@ -40,6 +40,104 @@ Public Class Frm_ImportTests
         Assert.False(form.Visible)
     End Sub
 
+    <Fact>
+    Public Sub OpensTheArchiveSelectedInExplorer()
+        Environment.SetEnvironmentVariable("EXPLORER_SELECTION", Archive("Alpha"))
+        Assert.Empty(Answer(Sub() Run("LoadTribe")))
+        Assert.Equal("Alpha", Box("txtgrandname"))
+        Assert.True(File.Exists(Path.Combine(documents, "Alpha", "FamilyTree.db")))
+        Assert.True(File.Exists(Path.Combine(documents, "Tribes.db")))
+    End Sub
+
+    <Fact>
+    Public Sub OpensTheArchiveSelectedOnTheDesktop()
+        Environment.SetEnvironmentVariable("DESKTOP_SELECTION", Archive("Alpha"))
+        Assert.Empty(Answer(Sub() Run("LoadTribe")))
+        Assert.Equal("Alpha", Box("txtgrandname"))
+    End Sub
+
+    <Fact>
+    Public Sub OpenButtonShowsThePickedArchive()
+        Assert.Empty(Answer(Sub() Run("btnopen_Click"), Archive("Alpha")))
+        Assert.Equal("Alpha", Box("txttribe"))
+        Assert.Equal("Alpha", Box("txtanswer"))
+    End Sub
+
+    <Fact>
+    Public Sub ImportsANewTribe()
+        Environment.SetEnvironmentVariable("EXPLORER_SELECTION", Archive("Alpha"))
+        Dim messages = Answer(Sub()
+                                  Run("LoadTribe")
+                                  Run("btnimport_Click")
+                              End Sub)
+        Assert.Equal({"تم استيراد القبيلة بنجاح."}, messages)
+        Assert.Equal(1L, CLng(Sql(register, "SELECT COUNT(*) FROM Tribes WHERE Tribe_Name=@Tribe_Name AND Answer=@Tribe_Name", "Alpha")))
+        For Each imported In {"FamilyTree.db", "Images/1.png", "Default_Male.png", "Default_Female.png"}
+            Assert.True(File.Exists(Path.Combine(tribes, "Alpha", imported)), imported)
+        Next
+        AssertExtractedFilesRemoved()
+    End Sub
+
+    <Fact>
+    Public Sub ClosingRemovesTheExtractedFiles()
+        Environment.SetEnvironmentVariable("EXPLORER_SELECTION", Archive("Alpha"))
+        Answer(Sub()
+                   Run("LoadTribe")
+                   Run("btnclose_Click")
+               End Sub)
+        Assert.True(form.IsDisposed)
+        AssertExtractedFilesRemoved()
+    End Sub
+
+    <Fact>
+    Public Sub AsksForOneArchiveWhenNoneOrTwoAreSelected()
+        Assert.Contains("رجاء النقر على زر فتح ملف قبيلة", Answer(Sub() Run("LoadTribe")).Single())
+        Assert.False(form.IsDisposed)
+
+        Environment.SetEnvironmentVariable("EXPLORER_SELECTION", Archive("Alpha") & Path.PathSeparator & Archive("Beta"))
+        Assert.Contains("رجاء اختيار ملف واحد", Answer(Sub() Run("LoadTribe")).First())
+        Assert.True(form.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub ArchiveWithoutTribesDbShowsTheErrorAndRemovesItsFolder()
+        Environment.SetEnvironmentVariable("EXPLORER_SELECTION", Archive("Broken", withTribesDb:=False))
+        Assert.Contains("Tribes.db", Answer(Sub() Run("LoadTribe")).First())
+        Assert.False(Directory.Exists(Path.Combine(documents, "Broken")))
+    End Sub
+
+    <Fact>
+    Public Sub RefusesToImportWithNothingOpenedOrATribeAlreadyRegistered()
+        Assert.Equal({"رجاز النقر على زر فتح ملف القبيلة"}, Answer(Sub() Run("btnimport_Click")))
+
+        Environment.SetEnvironmentVariable("EXPLORER_SELECTION", Archive("Alpha"))
+        Sql(register, "INSERT INTO Tribes (Tribe_Name) VALUES (@Tribe_Name)", "Alpha")
+        Dim messages = Answer(Sub()
+                                  Run("LoadTribe")
+                                  Run("btnimport_Click")
+                              End Sub)
+        Assert.Contains("القبيلة موجودة ضمن القبائل المسجلة", messages.Single())
+        Assert.Equal(1L, CLng(Sql(register, "SELECT COUNT(*) FROM Tribes")))
+        Assert.False(Directory.Exists(tribes))
+        Assert.Equal("", Box("txttribe") & Box("txtgrandname") & Box("ListBox1"))
+        AssertExtractedFilesRemoved()
+    End Sub
+
+    <Fact>
+    Public Sub CancelInTheOpenDialogLeavesTheFormAsItWas()
+        Assert.Empty(Answer(Sub() Run("btnopen_Click"), pathToType:=Nothing))
+        Assert.Equal("", Box("txttribe") & Box("ListBox1"))
+    End Sub
+
+    <Fact>
+    Public Sub RefusesAnArchiveNameThatIsNoFolderUnderDocuments()
+        Dim dots As String = Path.Combine(work, "..FMTZ")
+        File.Copy(Archive("Alpha"), dots)
+        Environment.SetEnvironmentVariable("EXPLORER_SELECTION", dots)
+        Assert.Equal("خطأ في عرض اسم القبيلة", Answer(Sub() Run("LoadTribe")).First())
+        Assert.Equal("", Box("txttribe") & Box("ListBox1"))
+    End Sub
+
     ''' <summary>
     ''' Runs a method or click handler of the form, as the form itself calls it.
     ''' </summary>
