@@ -114,6 +114,7 @@ Public Class Frm_Import
             MsgBox(ex.Message)
             If My.Computer.FileSystem.DirectoryExists(ExportPath) Then Directory.Delete(ExportPath, True)
             DeleteTribeFile()
+            Clear()
         End Try
     End Sub
     ''' <summary>
@@ -133,7 +134,7 @@ Public Class Frm_Import
         End Try
         Application.Exit()
     End Sub
-    Private Sub Create_Tribe()
+    Private Function Create_Tribe() As Boolean
         Dim sql As String = String.Empty
         Dim recordsaffected As Integer = 0
         Dim command1 As New SQLiteCommand()
@@ -163,6 +164,7 @@ Public Class Frm_Import
                 connection.Close()
                 Data.SQLite.SQLiteConnection.ClearAllPools()
             End Using
+            Return True
         Catch ex As Exception
             ' A duplicate tribe is recognised only by this text in the SQLite error message. Any
             ' other error is shown as is and the form is left filled in.
@@ -173,7 +175,8 @@ Public Class Frm_Import
                 MsgBox(ex.Message)
             End If
         End Try
-    End Sub
+        Return False
+    End Function
     Private Sub CopyFoldersToTribes()
         Try
             If My.Computer.FileSystem.FileExists(ExportPath & "\FamilyTree.db") Then
@@ -209,8 +212,9 @@ Public Class Frm_Import
             Clear()
         ElseIf Duplicate = "False" Then
             ' The tribe row is inserted first, then the files are copied out of the extracted
-            ' folder. Only after that is the folder deleted, because the copy reads from it.
-            Create_Tribe()
+            ' folder. Only after that is the folder deleted, because the copy reads from it. If the
+            ' insert fails, nothing is copied and the import stops.
+            If Not Create_Tribe() Then Exit Sub
             CopyFoldersToTribes()
             Directory.Delete(ExportPath, True)
             DeleteTribeFile()
@@ -279,8 +283,10 @@ Public Class Frm_Import
         If ListBox1.Items.Count > 1 Then
             Dim msg = MessageBox.Show("رجاء اختيار ملف واحد " & vbCrLf & "سيتم إغلاق البرنامج  ", "استيراد قبيلة", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, MessageBoxOptions.RightAlign, False)
             Me.Close()
+            Exit Sub
         End If
         GetFolder()
+        If txttribe.Text = "" Then Exit Sub
         DisplayInformation()
     End Sub
     ''' <summary>
@@ -311,6 +317,8 @@ Public Class Frm_Import
                             MyReader.Close()
                         End If
                     End Using
+                    MyCommand.Dispose()
+                    command1.Dispose()
                 End Using
                 connection.Close()
                 Data.SQLite.SQLiteConnection.ClearAllPools()
@@ -378,7 +386,6 @@ Public Class Frm_Import
         DisplayInformation()
     End Sub
     Private Sub GetTribeFile()
-        DeleteTribeFile()
         Try
             Using ofd As New OpenFileDialog
                 ' The pattern "*.FMTZ*" also lists files whose extension merely starts with FMTZ.
@@ -386,6 +393,7 @@ Public Class Frm_Import
                 ofd.Title = "رجاء تحديد ملف القبيلة المضغوط المراد استيرادها"
                 ofd.Multiselect = False
                 If (ofd.ShowDialog = DialogResult.OK) Then
+                    DeleteTribeFile()
                     ' Until extraction finishes, ExportPath holds only the file name, not a folder
                     ' path.
                     ExportPath = Path.GetFileName(ofd.FileName)
@@ -408,6 +416,7 @@ Public Class Frm_Import
         Catch ex As Exception
             MsgBox(ex.Message)
             Dim msg = MessageBox.Show("لا توجد بيانات أي قبيلة في المجلد المختار ", "استيراد قبيلة", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, MessageBoxOptions.RightAlign, False)
+            Clear()
         End Try
     End Sub
     ''' <summary>

@@ -121,6 +121,15 @@ Public Class Frm_ImportTests
         Assert.False(Directory.Exists(tribes))
         Assert.Equal("", Box("txttribe") & Box("txtgrandname") & Box("ListBox1"))
         AssertExtractedFilesRemoved()
+
+        ' "Alpha " passes the check, but its insert is trimmed to the registered "Alpha" and fails.
+        Environment.SetEnvironmentVariable("EXPLORER_SELECTION", Archive("Alpha "))
+        messages = Answer(Sub()
+                              Run("LoadTribe")
+                              Run("btnimport_Click")
+                          End Sub)
+        Assert.Contains("القبيلة موجودة ضمن القبائل المسجلة", messages.Single())
+        Assert.False(Directory.Exists(tribes))
     End Sub
 
     <Fact>
