@@ -136,7 +136,6 @@ Public Class Frm_Import
     End Sub
     Private Function Create_Tribe() As Boolean
         Dim sql As String = String.Empty
-        Dim recordsaffected As Integer = 0
         Dim command1 As New SQLiteCommand()
         sql += "INSERT INTO Tribes(Tribe_Name,Grand_Name,Sur_Name,Tribe_Information,TribeLineage,Grand_Id,Grand_Chain,PassWord,Question,Answer" & vbCrLf & ") "
         sql += "VALUES (@Tribe_Name,@Grand_Name,@Sur_Name,@Tribe_Information,@TribeLineage,@Grand_Id,@Grand_Chain,@PassWord,@Question,@Answer)"
@@ -158,7 +157,7 @@ Public Class Frm_Import
                     command1.Connection = connection
                     command1.CommandText = sql
                     connection.Open()
-                    recordsaffected = command1.ExecuteNonQuery
+                    command1.ExecuteNonQuery()
                     command1.Dispose()
                 End Using
                 connection.Close()
@@ -200,13 +199,13 @@ Public Class Frm_Import
     ''' </summary>
     Private Sub btnimport_Click(sender As Object, e As EventArgs) Handles btnimport.Click
         If ListBox1.Items.Count = 0 Then
-            Dim msg = MessageBox.Show("رجاز النقر على زر فتح ملف القبيلة", "استيراد قبيلة", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, MessageBoxOptions.RightAlign, False)
+            MessageBox.Show("رجاز النقر على زر فتح ملف القبيلة", "استيراد قبيلة", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, MessageBoxOptions.RightAlign, False)
             Exit Sub
         End If
         Duplicate = ""
         CheckTribeExistanse()
         If Duplicate = "True" Then
-            Dim msg = MessageBox.Show("القبيلة موجودة ضمن القبائل المسجلة " & vbCrLf & "يمكن النقر على زر فتح قبيلة " & vbCrLf & "لاستيراد قبيلة أخرى", "استيراد قبيلة", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, MessageBoxOptions.RightAlign, False)
+            MessageBox.Show("القبيلة موجودة ضمن القبائل المسجلة " & vbCrLf & "يمكن النقر على زر فتح قبيلة " & vbCrLf & "لاستيراد قبيلة أخرى", "استيراد قبيلة", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, MessageBoxOptions.RightAlign, False)
             If My.Computer.FileSystem.DirectoryExists(ExportPath) Then Directory.Delete(ExportPath, True)
             DeleteTribeFile()
             Clear()
@@ -276,12 +275,12 @@ Public Class Frm_Import
         GetTribeName()
         ' No file selected means the form stays open and waits for the open-file button.
         If ListBox1.Items.Count = 0 Then
-            Dim msg = MessageBox.Show("تم فتح النافذة دون اختيار أي ملف " & vbCrLf & "رجاء النقر على زر فتح ملف قبيلة" & vbCrLf & "عندما تفتح نافذة استيراد قبيلة.", "استيراد قبيلة", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, MessageBoxOptions.RightAlign, False)
+            MessageBox.Show("تم فتح النافذة دون اختيار أي ملف " & vbCrLf & "رجاء النقر على زر فتح ملف قبيلة" & vbCrLf & "عندما تفتح نافذة استيراد قبيلة.", "استيراد قبيلة", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, MessageBoxOptions.RightAlign, False)
             Exit Sub
         End If
         ' More than one selected archive is refused and the form closes.
         If ListBox1.Items.Count > 1 Then
-            Dim msg = MessageBox.Show("رجاء اختيار ملف واحد " & vbCrLf & "سيتم إغلاق البرنامج  ", "استيراد قبيلة", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, MessageBoxOptions.RightAlign, False)
+            MessageBox.Show("رجاء اختيار ملف واحد " & vbCrLf & "سيتم إغلاق البرنامج  ", "استيراد قبيلة", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, MessageBoxOptions.RightAlign, False)
             Me.Close()
             Exit Sub
         End If
@@ -296,30 +295,21 @@ Public Class Frm_Import
     Private Sub CheckTribeExistanse()
         If txttribe.Text = "" Then Exit Sub
         Try
-            Dim recordsaffected As Integer = 0
-            Dim command1 As New SQLiteCommand()
             Dim query As String = "SELECT* FROM Tribes where Tribe_Name=@Tribe_Name"
             Using connection As New SQLiteConnection(connection2.ToString)
-                Using sqlcom As New SQLiteCommand(connection)
-                    command1.Connection = connection
-                    command1.CommandText = query
-                    connection.Open()
-                    Dim MyCommand As New SQLiteCommand(query, connection)
-                    MyCommand.Parameters.AddWithValue("@Tribe_Name", txttribe.Text)
-                    Using MyReader As SQLiteDataReader = MyCommand.ExecuteReader
-                        If MyReader.HasRows Then
-                            Duplicate = ""
-                            Duplicate = "True"
-                            MyReader.Close()
-                        Else
-                            Duplicate = ""
-                            Duplicate = "False"
-                            MyReader.Close()
-                        End If
-                    End Using
-                    MyCommand.Dispose()
-                    command1.Dispose()
+                connection.Open()
+                Dim MyCommand As New SQLiteCommand(query, connection)
+                MyCommand.Parameters.AddWithValue("@Tribe_Name", txttribe.Text)
+                Using MyReader As SQLiteDataReader = MyCommand.ExecuteReader
+                    If MyReader.HasRows Then
+                        Duplicate = "True"
+                        MyReader.Close()
+                    Else
+                        Duplicate = "False"
+                        MyReader.Close()
+                    End If
                 End Using
+                MyCommand.Dispose()
                 connection.Close()
                 Data.SQLite.SQLiteConnection.ClearAllPools()
             End Using
@@ -415,7 +405,7 @@ Public Class Frm_Import
             End Using
         Catch ex As Exception
             MsgBox(ex.Message)
-            Dim msg = MessageBox.Show("لا توجد بيانات أي قبيلة في المجلد المختار ", "استيراد قبيلة", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, MessageBoxOptions.RightAlign, False)
+            MessageBox.Show("لا توجد بيانات أي قبيلة في المجلد المختار ", "استيراد قبيلة", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, MessageBoxOptions.RightAlign, False)
             Clear()
         End Try
     End Sub
