@@ -43,15 +43,15 @@ Public Class Frm_Import
                         da.Fill(dt)
                         If dt.Rows.Count > 0 Then
                             userInfo = dt.Rows(0)
-                            txtgrandid.Text = CType(userInfo("Grand_Id"), String)
-                            txtgrandname.Text = CType(userInfo("Grand_Name"), String)
-                            txtsurname.Text = CType(userInfo("Sur_Name"), String)
-                            txttribeinfo.Text = CType(userInfo("Tribe_Information"), String)
-                            txttribelineage.Text = CType(userInfo("TribeLineage"), String)
-                            txtgrandchain.Text = CType(userInfo("Grand_Chain"), String)
-                            txtpassword.Text = CType(userInfo("PassWord"), String)
-                            txtquestion.Text = CType(userInfo("Question"), String)
-                            txtanswer.Text = CType(userInfo("Answer"), String)
+                            txtgrandid.Text = userInfo("Grand_Id")
+                            txtgrandname.Text = userInfo("Grand_Name")
+                            txtsurname.Text = userInfo("Sur_Name")
+                            txttribeinfo.Text = userInfo("Tribe_Information")
+                            txttribelineage.Text = userInfo("TribeLineage")
+                            txtgrandchain.Text = userInfo("Grand_Chain")
+                            txtpassword.Text = userInfo("PassWord")
+                            txtquestion.Text = userInfo("Question")
+                            txtanswer.Text = userInfo("Answer")
                         End If
                     End Using
                 End Using
