@@ -183,8 +183,8 @@ Public Class Frm_Import
                 Dim tribefile As String = Application.StartupPath & "\Tribes\" & txttribe.Text & "\FamilyTree.db"
                 My.Computer.FileSystem.CopyFile(sourceFile, tribefile, True)
             End If
-            If My.Computer.FileSystem.DirectoryExists(ExportPath & "\\Images") Then
-                Dim sourceFile As String = ExportPath & "\\Images"
+            If My.Computer.FileSystem.DirectoryExists(ExportPath & "\Images") Then
+                Dim sourceFile As String = ExportPath & "\Images"
                 Dim tribefile As String = Application.StartupPath & "\Tribes\" & txttribe.Text & "\Images"
                 My.Computer.FileSystem.CopyDirectory(sourceFile, tribefile, True)
             End If
@@ -227,7 +227,7 @@ Public Class Frm_Import
         Dim maleimagesource As String = Application.StartupPath & "\Default Images\Default_Male.png"
         Dim maleimagedest As String = Application.StartupPath & "\Tribes\" & txttribe.Text & "\Default_Male.png"
         Dim femaleimagesource As String = Application.StartupPath & "\Default Images\Default_Female.png"
-        Dim femaleimagedest As String = Application.StartupPath & "\Tribes\" & txttribe.Text & "\\Default_Female.png"
+        Dim femaleimagedest As String = Application.StartupPath & "\Tribes\" & txttribe.Text & "\Default_Female.png"
         My.Computer.FileSystem.CopyFile(maleimagesource, maleimagedest, True)
         My.Computer.FileSystem.CopyFile(femaleimagesource, femaleimagedest, True)
     End Sub
